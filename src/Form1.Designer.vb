@@ -287,6 +287,8 @@ Partial Class Form1
         'CheckBoxRev
         '
         Me.CheckBoxRev.AutoSize = True
+        Me.CheckBoxRev.Checked = My.MySettings.Default.RevDir
+        Me.CheckBoxRev.DataBindings.Add(New System.Windows.Forms.Binding("Checked", My.MySettings.Default, "RevDir", True, System.Windows.Forms.DataSourceUpdateMode.OnPropertyChanged))
         Me.CheckBoxRev.Location = New System.Drawing.Point(24, 132)
         Me.CheckBoxRev.Name = "CheckBoxRev"
         Me.CheckBoxRev.Size = New System.Drawing.Size(114, 17)
