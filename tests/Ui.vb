@@ -6,9 +6,12 @@ Imports ASCOM.PELSANIA
 Module Ui
     Public ReadOnly Settings As Global.ASCOM.PELSANIA.My.MySettings = Global.ASCOM.PELSANIA.My.MySettings.Default
 
-    ' Shows a new main window with the given driver id stored.
+    ' Shows a new main window with the given driver id and the default steps stored.
     Public Function Open(ByVal driverId As String) As Form1
         Settings.DriverId = driverId
+        Settings.Movesize = 2000
+        Settings.IncDecSize = 500
+        Settings.RevDir = False
         Dim f As New Form1()
         f.Show()
         Application.DoEvents()
