@@ -83,12 +83,13 @@ Public Class Form1Tests
         Dim f = Connected(5000)
         Click(f, "ButtonFocusOut")
         Assert.Equal("Moving Out", f.LabelMoving.Text)
-        Dim shown As New HashSet(Of String)
+        Dim shown As New List(Of String)
         Pump(Function()
                  If f.LabelMoving.Visible Then shown.Add(f.TextBoxPos.Text)
-                 Return shown.Count < 2 OrElse f.LabelMoving.Visible
+                 Return f.TimerIsMoving.Enabled
              End Function)
-        Assert.True(shown.Any(Function(p) p > "05000" AndAlso p < "07000"))
+        Assert.Contains(shown, Function(p) p > "05000" AndAlso p < "07000")
+        Assert.False(f.LabelMoving.Visible)
         Assert.Equal("07000", f.TextBoxPos.Text)
         Click(f, "ButtonFocusIn")
         Assert.Equal("Moving In", f.LabelMoving.Text)

@@ -4,14 +4,14 @@ Imports ASCOM.DriverAccess
 Public Class ProgramTests
     <Fact>
     Public Sub StartShowsTheMainWindowWithConnectDisabledUntilAFocuserIsChosen()
-        Assert.Equal("ASCOM.PELSANIA.Form1 v1.2 Connect enabled: False", ProgramRun.Start("Describe", Guid.NewGuid().ToString()))
+        Assert.Equal("ASCOM.PELSANIA.Form1 v1.2 Connect enabled: False", ProgramRun.Start("Describe", "FirstStart"))
     End Sub
 
     <Fact>
     Public Sub SettingsAreSavedAtCloseAndRestoredAtTheNextStart()
-        Dim user = Guid.NewGuid().ToString()
-        ProgramRun.Start("ChangeSettings", user)
-        Assert.Equal("3500 300 True ASCOM.Simulator.Focuser Simulated focuser {X=321,Y=123}", ProgramRun.Start("ReadSettings", user))
+        Dim newUser = Guid.NewGuid().ToString()
+        ProgramRun.Start("ChangeSettings", newUser)
+        Assert.Equal("3500 300 True ASCOM.Simulator.Focuser Simulated focuser {X=321,Y=123}", ProgramRun.Start("ReadSettings", newUser))
     End Sub
 End Class
 

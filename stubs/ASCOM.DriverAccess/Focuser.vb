@@ -54,9 +54,9 @@ Public Class Focuser
     ' Where the focuser is now, worked out from the time since the move began.
     Public ReadOnly Property Position As Integer
         Get
-            Dim travelled As Integer = CInt(Math.Min(Int32.MaxValue, (Date.Now - moveStart).TotalSeconds * StepsPerSecond))
+            Dim travelled As Double = (Date.Now - moveStart).TotalSeconds * StepsPerSecond
             If Math.Abs(target - startPos) <= travelled Then Return target
-            Return startPos + Math.Sign(target - startPos) * travelled
+            Return startPos + Math.Sign(target - startPos) * CInt(travelled)
         End Get
     End Property
 
