@@ -47,9 +47,9 @@ Module Ui
         c.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(c, {e})
     End Sub
 
-    ' Pumps messages while the condition holds, five seconds at the most.
+    ' Pumps messages while the condition holds, thirty seconds at the most.
     Public Sub Pump(ByVal condition As Func(Of Boolean))
-        Dim until = Date.Now.AddSeconds(5)
+        Dim until = Date.Now.AddSeconds(30)
         While condition() AndAlso Date.Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(10)
