@@ -11,8 +11,6 @@ Public Class Focuser
     Shared moveStart As Date = Date.Now
     Shared maxSteps As Integer = 50000
 
-    Private isConnected As Boolean
-
     ' The chooser: only the simulated focuser is installed.
     Public Shared Function Choose(ByVal id As String) As String
         If id = "" Then id = SimulatorId
@@ -25,13 +23,6 @@ Public Class Focuser
     End Sub
 
     Public Property Connected As Boolean
-        Get
-            Return isConnected
-        End Get
-        Set(value As Boolean)
-            isConnected = value
-        End Set
-    End Property
 
     Public ReadOnly Property Description As String
         Get
