@@ -13,10 +13,10 @@ Public Class Form1
     Private driver As ASCOM.DriverAccess.Focuser
 
     Private Sub buttonChoose_Click(sender As Object, e As EventArgs) Handles buttonChoose.Click
-        ' The current id preselects the chooser. An empty result creates no driver but still
-        ' overwrites the stored id, which disables Connect.
-        My.Settings.DriverId = ASCOM.DriverAccess.Focuser.Choose(My.Settings.DriverId)
-        If Not String.IsNullOrEmpty(My.Settings.DriverId) Then
+        ' The current id preselects the chooser. An empty result (Cancel) keeps the stored id.
+        Dim chosen As String = ASCOM.DriverAccess.Focuser.Choose(My.Settings.DriverId)
+        If Not String.IsNullOrEmpty(chosen) Then
+            My.Settings.DriverId = chosen
             driver = New ASCOM.DriverAccess.Focuser(My.Settings.DriverId)
             SetProps()
         End If
@@ -68,7 +68,7 @@ Public Class Form1
         buttonConnect.Enabled = Not String.IsNullOrEmpty(My.Settings.DriverId)
         buttonChoose.Enabled = Not IsConnected
         buttonConnect.Text = IIf(IsConnected, "Disconnect", "Connect")
-        ButtonProp.Enabled = Not IsConnected
+        ButtonProp.Enabled = Not IsConnected AndAlso driver IsNot Nothing
 
         ButtonFocusIn.Enabled = IsConnected
         ButtonFocusOut.Enabled = IsConnected
@@ -100,8 +100,13 @@ Public Class Form1
         NumericUpDownIncDec.Value = My.Settings.IncDecSize
         If My.Settings.DriverId <> "" Then
             ' The driver is created but not connected; connection only happens via Connect.
-            driver = New ASCOM.DriverAccess.Focuser(My.Settings.DriverId)
-            Call SetProps()
+            Try
+                driver = New ASCOM.DriverAccess.Focuser(My.Settings.DriverId)
+                Call SetProps()
+            Catch ex As System.Exception
+                MsgBox(ex.Message, 48, "ASCOM Connect Error")
+                ButtonProp.Enabled = False
+            End Try
         Else
             buttonConnect.Enabled = False
             ButtonProp.Enabled = False
@@ -188,6 +193,8 @@ Public Class Form1
         End If
     End Sub
     Private Sub TimerIsMoving_Tick(sender As Object, e As EventArgs) Handles TimerIsMoving.Tick
+        ' While disconnected the driver is not polled; the next tick after Connect carries on.
+        If Not IsConnected Then Exit Sub
         LabelMoving.Visible = True
         If driver.IsMoving = False Then
             LabelMoving.Visible = False
@@ -205,8 +212,10 @@ Public Class Form1
     End Sub
 
     Private Sub ButtonFocusSet_Click(sender As Object, e As EventArgs) Handles ButtonFocusSet.Click
-        ' Only the upper bound is clamped here; the text is then converted and sent as an absolute
-        ' target.
+        ' Text that is not a number is ignored; a number is clamped to 0..MaxStep, then converted
+        ' and sent as an absolute target.
+        If Not IsNumeric(TextBoxPos.Text) Then Exit Sub
+        If CDbl(TextBoxPos.Text) < 0 Then TextBoxPos.Text = "00000"
         If CDbl(TextBoxPos.Text) > MaxStep Then
             TextBoxPos.Text = Format(MaxStep, "00000")
         End If
@@ -220,10 +229,12 @@ Public Class Form1
         IncDecSize = NumericUpDownIncDec.Value
     End Sub
     Private Sub ButtonStepInc_Click(sender As Object, e As EventArgs) Handles ButtonStepInc.Click
-        ' The step is kept within 0..10000, matching the designer range of the move size box;
-        ' setting Value raises ValueChanged, which writes MoveMultiplyer back.
+        ' The step is kept within 0..10000, matching the designer range of the move size box, and
+        ' within the box's Maximum, which Connect lowers to a smaller MaxStep; setting Value raises
+        ' ValueChanged, which writes MoveMultiplyer back.
         MoveMultiplyer = MoveMultiplyer + IncDecSize
         If MoveMultiplyer > 10000 Then MoveMultiplyer = 10000
+        If MoveMultiplyer > NumericUpDownMoveSize.Maximum Then MoveMultiplyer = NumericUpDownMoveSize.Maximum
         NumericUpDownMoveSize.Value = MoveMultiplyer
     End Sub
 
@@ -271,7 +282,9 @@ Public Class Form1
     Private Sub KeyControl_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KeyControl.KeyUp
         Dim keycode As String = ""
         keycode = e.KeyCode
-        ' While IgnoreKey is True, KeyHeld stays True and KeyDown keeps ignoring input.
+        ' While IgnoreKey is True, KeyHeld stays True and KeyDown keeps ignoring input, until Alt
+        ' is released.
+        If keycode = 18 Then IgnoreKey = False
         If IgnoreKey = False Then KeyHeld = False
     End Sub
 

@@ -10,9 +10,12 @@ Public Class Form1Tests
     ReadOnly focuser As New Focuser(Sim)
 
     <Fact>
-    Public Sub ChooseStoresTheChosenFocuserAndCancelClearsIt()
+    Public Sub ChooseStoresTheChosenFocuserAndCancelKeepsIt()
         Dim f = Open("")
         Assert.False(Find(Of Button)(f, "buttonConnect").Enabled)
+        Answer(Sub(d) d.CancelButton.PerformClick())
+        Click(f, "buttonChoose")
+        Assert.False(Find(Of Button)(f, "ButtonProp").Enabled)
         Answer(Sub(d) Submit(d, Sim))
         Click(f, "buttonChoose")
         Assert.Equal(Sim, Settings.DriverId)
@@ -26,8 +29,8 @@ Public Class Form1Tests
                End Sub)
         Click(f, "buttonChoose")
         Assert.Equal(Sim, preset)
-        Assert.Equal("", Settings.DriverId)
-        Assert.False(Find(Of Button)(f, "buttonConnect").Enabled)
+        Assert.Equal(Sim, Settings.DriverId)
+        Assert.True(Find(Of Button)(f, "buttonConnect").Enabled)
         f.Close()
     End Sub
 
@@ -40,6 +43,16 @@ Public Class Form1Tests
         Click(f, "buttonConnect")
         Assert.Equal("Connect", Text(f, "buttonConnect"))
         AssertConnected(f, False)
+
+        Click(f, "buttonConnect")
+        Click(f, "ButtonFocusOut")
+        Click(f, "buttonConnect")
+        Dim until = Date.Now.AddMilliseconds(500)
+        Pump(Function() Date.Now < until)
+        Assert.Equal("01234", f.TextBoxPos.Text)
+        Click(f, "buttonConnect")
+        WaitForTheMove(f)
+        Assert.Equal("03234", f.TextBoxPos.Text)
         f.Close()
     End Sub
 
@@ -65,6 +78,12 @@ Public Class Form1Tests
         Assert.Contains("ASCOM Connect Error: ", message)
         Assert.Contains("ASCOM.Missing.Focuser", message)
         AssertConnected(f, False)
+        f.Close()
+
+        Answer(Sub(d) d.Close())
+        f = Open("ASCOM.Missing.Focuser")
+        Assert.False(Find(Of Button)(f, "ButtonProp").Enabled)
+        Assert.Contains(f.KeyControl, f.Controls.Cast(Of Control)())
         f.Close()
     End Sub
 
@@ -161,6 +180,13 @@ Public Class Form1Tests
         Assert.Equal("Moving to 3000", f.LabelMoving.Text)
         WaitForTheMove(f)
         Assert.Equal(3000, focuser.Position)
+        f.TextBoxPos.Text = "-50"
+        Click(f, "ButtonFocusSet")
+        Assert.Equal("Moving to 0", f.LabelMoving.Text)
+        WaitForTheMove(f)
+        f.TextBoxPos.Text = "abc"
+        Click(f, "ButtonFocusSet")
+        Assert.False(f.TimerIsMoving.Enabled)
         f.Close()
     End Sub
 
@@ -180,6 +206,12 @@ Public Class Form1Tests
         stepSize.Value = 200
         Click(f, "ButtonStepDec")
         Assert.Equal(0D, stepSize.Value)
+        f.Close()
+
+        f = Connected(0, maxStep:=8000)
+        f.NumericUpDownMoveSize.Value = 7800
+        Click(f, "ButtonStepInc")
+        Assert.Equal(8000D, f.NumericUpDownMoveSize.Value)
         f.Close()
     End Sub
 
@@ -212,6 +244,12 @@ Public Class Form1Tests
         Raise(keyButton, "OnKeyDown", New KeyEventArgs(Keys.Right))
         Press(keyButton, Keys.Right)
         Assert.Equal(2500D, stepSize.Value)
+        Raise(keyButton, "OnKeyDown", New KeyEventArgs(Keys.Menu))
+        Press(keyButton, Keys.Right)
+        Raise(keyButton, "OnKeyUp", New KeyEventArgs(Keys.Menu))
+        Assert.Equal(2500D, stepSize.Value)
+        Press(keyButton, Keys.Right)
+        Assert.Equal(3000D, stepSize.Value)
 
         Find(Of Button)(f, "buttonConnect").Focus()
         Assert.False(f.LabelKey.Visible)
