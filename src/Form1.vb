@@ -245,16 +245,12 @@ Public Class Form1
     End Sub
     '-----------start of key control code---------------updated--sep2007
     Private Sub KeyControl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KeyControl.KeyDown
-        Dim keycode As String
         ' KeyHeld is set after the first accepted press and cleared only on KeyUp, so auto-repeat
         ' from a held key triggers one action, not a stream of moves.
         If IgnoreKey = False AndAlso KeyHeld = False Then
-            ' keycode is a String, so the Keys value is held as its decimal text and the cases
-            ' below compare against numbers written as strings.
-            keycode = e.KeyCode
-            Select Case keycode
-                ' 18 is Keys.Menu, the Alt key; it sets IgnoreKey instead of acting.
-                Case 18
+            Select Case e.KeyCode
+                ' The Alt key sets IgnoreKey instead of acting.
+                Case Keys.Menu
                     IgnoreKey = True
                 Case Else
                     IgnoreKey = False
@@ -263,14 +259,14 @@ Public Class Form1
                     ' stop.
                     driver.Halt()
                     ButtonFocusPos.PerformClick()
-                    Select Case keycode
-                        Case "40", "98" 'down arrow or keypad2
+                    Select Case e.KeyCode
+                        Case Keys.Down, Keys.NumPad2 'down arrow or keypad2
                             ButtonFocusOut.PerformClick()
-                        Case "38", "101" 'up arrow or keypad5
+                        Case Keys.Up, Keys.NumPad5 'up arrow or keypad5
                             ButtonFocusIn.PerformClick()
-                        Case "39", "99", "33" 'right arrow or keypad3 or PageUp
+                        Case Keys.Right, Keys.NumPad3, Keys.PageUp 'right arrow or keypad3 or PageUp
                             ButtonStepInc.PerformClick()
-                        Case "37", "97", "34" 'left arrow or keypad1 or PageDn
+                        Case Keys.Left, Keys.NumPad1, Keys.PageDown 'left arrow or keypad1 or PageDn
                             ButtonStepDec.PerformClick()
                         Case Else 'process all other keys
                     End Select
@@ -280,11 +276,9 @@ Public Class Form1
     End Sub
 
     Private Sub KeyControl_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles KeyControl.KeyUp
-        Dim keycode As String = ""
-        keycode = e.KeyCode
         ' While IgnoreKey is True, KeyHeld stays True and KeyDown keeps ignoring input, until Alt
         ' is released.
-        If keycode = 18 Then IgnoreKey = False
+        If e.KeyCode = Keys.Menu Then IgnoreKey = False
         If IgnoreKey = False Then KeyHeld = False
     End Sub
 
