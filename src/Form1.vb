@@ -41,7 +41,7 @@ Public Class Form1
                 NumericUpDownMoveSize.Maximum = MaxStep
                 LabelMaxStep.Text = "MaxStep = " & MaxStep
             Catch ex As System.Exception
-                MsgBox(ex.Message, 48, "ASCOM Connect Error")
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "ASCOM Connect Error")
             End Try
         End If
         SetUIState()
@@ -104,7 +104,7 @@ Public Class Form1
                 driver = New ASCOM.DriverAccess.Focuser(My.Settings.DriverId)
                 Call SetProps()
             Catch ex As System.Exception
-                MsgBox(ex.Message, 48, "ASCOM Connect Error")
+                MsgBox(ex.Message, MsgBoxStyle.Exclamation, "ASCOM Connect Error")
                 ButtonProp.Enabled = False
             End Try
         Else
@@ -286,7 +286,7 @@ Public Class Form1
     Private Sub Label3_Click(sender As Object, e As EventArgs) Handles Label3.Click
         Dim s As String
         s = "Focus-In = Up Arrow, KeyPad 5" & vbCrLf & "Focus-Out = Down Arrow, KeyPad 2" & vbCrLf & "Step-Inc = Right Arrow, KeyPad 3, PgUp" & vbCrLf & "Step-Dec = Left Arrow, KeyPad 1, PgDn" & vbCrLf & "Stop-Focuser = All other keys"
-        MsgBox(s, 64, "AFC - Keyboard usage")
+        MsgBox(s, MsgBoxStyle.Information, "AFC - Keyboard usage")
     End Sub
 
     Private Sub KeyControl_GotFocus(sender As Object, e As EventArgs) Handles KeyControl.GotFocus
