@@ -113,18 +113,10 @@ Public Class Form1
         End If
 
         '-----------start of key control code section----------updated--sep2007
-        Dim x As Integer, y As Integer, w As Integer, h As Integer
-        Dim s As String
-        x = ButtonKeyboardDummy.Location.X
-        y = ButtonKeyboardDummy.Location.Y
-        w = ButtonKeyboardDummy.Size.Width
-        h = ButtonKeyboardDummy.Size.Height
-        s = ButtonKeyboardDummy.Text
-
         ' KeyControl takes the size, position and caption of the hidden placeholder button.
-        KeyControl.Size = New System.Drawing.Size(w, h)
-        KeyControl.Location = New System.Drawing.Point(x, y)
-        KeyControl.Text = s
+        KeyControl.Size = ButtonKeyboardDummy.Size
+        KeyControl.Location = ButtonKeyboardDummy.Location
+        KeyControl.Text = ButtonKeyboardDummy.Text
         Me.Controls.Add(KeyControl)  '-----important-------make KeyControl click button control added on the fly 
         ToolTip1.SetToolTip(KeyControl, "Click to activate keyboard control")
         ' It stays disabled until SetUIState sees a connection.
