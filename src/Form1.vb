@@ -65,9 +65,6 @@ Public Class Form1
         buttonConnect.Enabled = Not String.IsNullOrEmpty(My.Settings.DriverId)
         buttonChoose.Enabled = Not IsConnected
         buttonConnect.Text = IIf(IsConnected, "Disconnect", "Connect")
-        buttonConnect.Enabled = Not String.IsNullOrEmpty(My.Settings.DriverId)
-        buttonChoose.Enabled = Not IsConnected
-        buttonConnect.Text = IIf(IsConnected, "Disconnect", "Connect")
         ButtonProp.Enabled = Not IsConnected AndAlso driver IsNot Nothing
 
         ButtonFocusIn.Enabled = IsConnected
